@@ -2,7 +2,6 @@
 ' members that frmMain calls. The store is the text file contacts.txt in the working directory:
 ' one contact a line, its FileAs, home, email, business and mobile fields separated by tabs.
 Imports System.IO
-Imports Microsoft.VisualBasic
 
 Namespace Microsoft.WindowsMobile.PocketOutlook
 
