@@ -6,6 +6,7 @@ Imports System.IO
 Namespace Microsoft.WindowsMobile.PocketOutlook
 
     Public Class OutlookSession
+        Implements IDisposable
         Private ReadOnly oContacts As New ContactFolder("contacts.txt")
 
         Public ReadOnly Property Contacts() As ContactFolder
@@ -13,6 +14,10 @@ Namespace Microsoft.WindowsMobile.PocketOutlook
                 Return oContacts
             End Get
         End Property
+
+        ' The store file is read whole and written back at each Remove, so this session holds nothing open.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ContactFolder
